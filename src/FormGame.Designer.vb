@@ -77,6 +77,7 @@ Partial Class FormGame
         Me.DataGridViewGame.Location = New System.Drawing.Point(66, 85)
         Me.DataGridViewGame.MultiSelect = False
         Me.DataGridViewGame.Name = "DataGridViewGame"
+        Me.DataGridViewGame.ReadOnly = True
         Me.DataGridViewGame.RowHeadersVisible = False
         crs.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
         crs.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))

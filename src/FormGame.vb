@@ -2,7 +2,7 @@ Public Class FormGame
     Private CanvasBitmap As Bitmap
     Private Canvas As Graphics
 
-    Private Sub GameForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub GameForm_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
         'resize the progress bar
         ResizeProgressBar()
 
