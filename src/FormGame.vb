@@ -162,6 +162,13 @@ Public Class FormGame
         ProgressBar.Width = Me.StatusStripGame.Width - Me.StatusLabelPlayer.Width - 30
     End Sub
 
+    Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+        ' Under Mono, Application.DoEvents, which runs the game loop, hands key messages on without
+        ' the menus' shortcut keys (F1, Alt+F4), so they are processed here on their way to the grid.
+        If (m.Msg = &H100 OrElse m.Msg = &H104) AndAlso ProcessCmdKey(m, CType(m.WParam.ToInt32(), Keys) Or ModifierKeys) Then Return True
+        Return MyBase.ProcessKeyPreview(m)
+    End Function
+
     Private Sub DataGridViewGame_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridViewGame.KeyDown
         If e.KeyCode = Keys.Space Then ChoseSquare = True
     End Sub
