@@ -188,7 +188,7 @@ Public Class JobTests
     Public Sub AboutNamesTheProgramAndItsYears()
         Run(Sub() GameForm.AboutToolStripMenuItem.PerformClick(), AddressOf CloseMessage)
         ' The test host, not the program, is the application here, so only the form is checked.
-        Assert.Matches("^SuperNova \S+ © 1994-2014 \S+$", Message)
+        Assert.Matches("^SuperNova [0-9.]+ © 1994-2014 \S+$", Message)
     End Sub
 
     <Fact>
