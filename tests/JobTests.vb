@@ -57,7 +57,8 @@ Public Class JobTests
                                                               End Function)
         Assert.EndsWith(" [thinking]", Title)
         Assert.Equal(1, WhosTurn)
-        Assert.Equal(1, Enumerable.Range(0, 36).Count(Function(I) Status(I \ 6, I Mod 6) = 2 AndAlso NumStars(I \ 6, I Mod 6) = 1))
+        Assert.Equal(1, Status.Cast(Of Integer).Count(Function(Owner) Owner = 2))
+        Assert.Equal(2, NumStars.Cast(Of Integer).Sum())
         Assert.False(GameForm.ForceMoveToolStripMenuItem.Enabled)
     End Sub
 
@@ -124,7 +125,7 @@ Public Class JobTests
         ' stands for all four corners.
         Assert.InRange(Searched, 1, 99)
         Assert.Equal(1, WhosTurn)
-        Assert.Equal(1, Enumerable.Range(0, 36).Sum(Function(I) NumStars(I \ 6, I Mod 6)))
+        Assert.Equal(1, NumStars.Cast(Of Integer).Sum())
         Assert.Equal(1, NumStars(0, 0) + NumStars(5, 0) + NumStars(0, 5) + NumStars(5, 5))
     End Sub
 
@@ -136,7 +137,7 @@ Public Class JobTests
                                                                   Return True
                                                               End Function)
         Assert.Equal(2, WhosTurn)
-        Assert.Equal(0, Enumerable.Range(0, 36).Sum(Function(I) NumStars(I \ 6, I Mod 6)))
+        Assert.Equal(0, NumStars.Cast(Of Integer).Sum())
     End Sub
 
     <Fact>
@@ -151,7 +152,7 @@ Public Class JobTests
         GameForm.BeginnerToolStripMenuItem.PerformClick()
         PlayGame(NumStars, Status, WhosTurn, Win)
         Assert.Equal(2, WhosTurn)
-        Assert.Equal(1, Enumerable.Range(0, 36).Count(Function(I) Status(I \ 6, I Mod 6) = 1))
+        Assert.Equal(1, Status.Cast(Of Integer).Count(Function(Owner) Owner = 1))
         GameForm.PlayersToolStripMenuItem1.PerformClick()
     End Sub
 

@@ -42,15 +42,16 @@ Public Class RuleTests
 
     <Fact>
     Public Sub ComputerTakesTheLegalSquareThatCapturesMost()
-        Place(NumStars, Status, 0, 0, 1, 2)
-        Place(NumStars, Status, 1, 0, 1, 1)
-        Place(NumStars, Status, 0, 1, 1, 1)
-        Place(NumStars, Status, 5, 5, 1, 1)
+        Place(NumStars, Status, 5, 0, 1, 2)
+        Place(NumStars, Status, 4, 0, 1, 1)
+        Place(NumStars, Status, 5, 1, 1, 1)
+        Place(NumStars, Status, 0, 5, 1, 1)
         Dim Hor, Ver As Integer
         SkillSetting = 1
+        GameOver = False
         GetCpuMove(NumStars, Status, 2, Hor, Ver)
         SkillSetting = 3
-        Assert.Equal((0, 0), (Hor, Ver))
+        Assert.Equal((5, 0), (Hor, Ver))
     End Sub
 
     <Fact>
