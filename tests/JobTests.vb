@@ -69,6 +69,8 @@ Public Class JobTests
         Place(NumStars, Status, 2, 0, 1, 2)
         Dim LookStars = CType(NumStars.Clone(), Integer(,)), LookStatus = CType(Status.Clone(), Integer(,))
         Assert.True(GameForm.SoundEffectsToolStripMenuItem.Checked)
+        ' Mono plays a sound that is not found without an error, so the sound is looked up here.
+        Assert.NotNull(Global.SuperNova.My.Resources.SuperNova)
         Game(NumStars, Status, WhosTurn, Win, 0, 0)
         ' The corner gives (1,0) its third star, and (1,0) bursts in turn.
         Assert.Equal({1, 0, 2, 1, 1}, {NumStars(0, 0), NumStars(1, 0), NumStars(2, 0), NumStars(0, 1), NumStars(1, 1)})
@@ -93,6 +95,7 @@ Public Class JobTests
         Game(NumStars, Status, WhosTurn, Win, 0, 0)
         Assert.Equal(-1, Win)
         Assert.Equal("Player " & Player & " wins", GameForm.StatusLabelPlayer.Text)
+        Assert.NotNull(If(Player = 1, Global.SuperNova.My.Resources.SNWin1, Global.SuperNova.My.Resources.SNWin2))
     End Sub
 
     <Fact>
