@@ -64,9 +64,12 @@ Public Class FormGame
             Application.DoEvents()
         Next Line
 
-        'Set background to bitmap
+        'Set background to bitmap, and dispose the bitmap it replaces. A resize during DoEvents
+        'above runs this again and shows its own bitmap, which is then CanvasBitmap and stays.
+        Dim OldImage As Image = PictureBoxBackground.Image
         PictureBoxBackground.Image = CanvasBitmap
-        ' Only the Graphics is disposed; the bitmap stays in use as the image.
+        If OldImage IsNot Nothing AndAlso OldImage IsNot CanvasBitmap Then OldImage.Dispose()
+        ' Only the Graphics is disposed; the new bitmap stays in use as the image.
         Canvas.Dispose()
     End Sub
 

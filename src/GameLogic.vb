@@ -153,7 +153,7 @@ Module GameLogic
             WhosTurn = 3 - WhosTurn
         Else
             FormGame.DataGridViewGame.CurrentCell = FormGame.DataGridViewGame.Rows(Ver).Cells(Hor)
-            FormGame.DataGridViewGame.Text = "R"
+            FormGame.DataGridViewGame.CurrentCell.Value = "R"
             ' Rescans the whole board until one full pass finds no square at capacity (a = 0). A
             ' neighbour pushed over capacity later in scan order bursts in the same pass, and an
             ' earlier one bursts in the next.
@@ -289,7 +289,8 @@ Module GameLogic
 
     ''' <summary>
     ''' Every square starts at -37 so that squares MinMaxPlay skips or abandons rank below any legal
-    ''' score.
+    ''' score, and the other player's squares at -38, so that a move forced before any square is
+    ''' scored is still made on a legal one.
     ''' </summary>
     Public Sub GetCpuMove(ByRef FutureNum(,) As Integer, ByRef FutureStatus(,) As Integer, ByRef WhosTurn As Integer, ByRef Hor As Integer, ByRef Ver As Integer)
         Dim HorPosition As Integer
@@ -305,7 +306,7 @@ Module GameLogic
 
         For HorPosition = 0 To 5
             For VerPosition = 0 To 5
-                Children(HorPosition, VerPosition) = -37
+                If FutureStatus(HorPosition, VerPosition) = 3 - WhosTurn Then Children(HorPosition, VerPosition) = -38 Else Children(HorPosition, VerPosition) = -37
             Next VerPosition
         Next HorPosition
         MinMaxPlay(FutureStatus, FutureNum, Children, WhosTurn)
