@@ -105,10 +105,10 @@ Module GameLogic
 
     Public Sub FillStars(ByVal A As Integer, ByVal B As Integer, ByVal NumStars(,) As Integer, ByVal WhosTurn As Integer)
         ''Fills stars into corresponding squares
-        Dim IsNotRed As Integer = GetMaxStars(A, B)
+        Dim MaxStars As Integer = GetMaxStars(A, B)
         FormGame.DataGridViewGame.CurrentCell = FormGame.DataGridViewGame.Rows(B).Cells(A)
         ' A count at or above capacity appears only mid-explosion and is shown as "R".
-        If NumStars(A, B) < IsNotRed Then
+        If NumStars(A, B) < MaxStars Then
             If WhosTurn = 1 Then
                 FormGame.DataGridViewGame.Rows(B).Cells(A).Value = StrDup(NumStars(A, B), "®")
                 ' Colours change only for a nonzero count, so an emptied cell keeps its previous
@@ -296,11 +296,11 @@ Module GameLogic
         Dim HorPosition As Integer
         Dim VerPosition As Integer
         Dim Children(5, 5) As Integer
-        Dim BestValue As Integer
-        Dim elbowC% = 0, elbowR% = 0
-        Dim MaxChildren As Integer
-        Dim PreciseVer() As Integer
-        Dim PreciseHor() As Integer
+        Dim TieIndex As Integer
+        Dim BestHor As Integer = 0, BestVer As Integer = 0
+        Dim TieCount As Integer
+        Dim TiedHor() As Integer
+        Dim TiedVer() As Integer
         FormGame.ProgressBar.Value = 0
         Forced = False
 
@@ -315,7 +315,7 @@ Module GameLogic
         For HorPosition = 0 To 5
             For VerPosition = 0 To 5
                 ' The strict comparison keeps the first maximum found, starting from (0,0).
-                If Children(HorPosition, VerPosition) > Children(elbowC, elbowR) Then elbowC = HorPosition : elbowR = VerPosition
+                If Children(HorPosition, VerPosition) > Children(BestHor, BestVer) Then BestHor = HorPosition : BestVer = VerPosition
             Next VerPosition
         Next HorPosition
 
@@ -323,30 +323,30 @@ Module GameLogic
             For VerPosition = 0 To 5
                 ' There is always at least one tie, the maximum itself, so the arrays below are
                 ' never empty.
-                If Children(HorPosition, VerPosition) = Children(elbowC, elbowR) Then MaxChildren = MaxChildren + 1
+                If Children(HorPosition, VerPosition) = Children(BestHor, BestVer) Then TieCount = TieCount + 1
             Next VerPosition
         Next HorPosition
 
-        ReDim PreciseVer(MaxChildren - 1)
-        ReDim PreciseHor(MaxChildren - 1)
-        BestValue = 0
+        ReDim TiedHor(TieCount - 1)
+        ReDim TiedVer(TieCount - 1)
+        TieIndex = 0
 
         For HorPosition = 0 To 5
             For VerPosition = 0 To 5
-                If Children(HorPosition, VerPosition) = Children(elbowC, elbowR) Then
+                If Children(HorPosition, VerPosition) = Children(BestHor, BestVer) Then
                     ''create list of equal values
-                    PreciseVer(BestValue) = HorPosition
-                    PreciseHor(BestValue) = VerPosition
-                    BestValue = BestValue + 1
+                    TiedHor(TieIndex) = HorPosition
+                    TiedVer(TieIndex) = VerPosition
+                    TieIndex = TieIndex + 1
                 End If
             Next VerPosition
         Next HorPosition
 
         ''move randomly
-        Hor = PreciseVer(CInt(Int(Rnd(1) * MaxChildren)))
+        Hor = TiedHor(CInt(Int(Rnd(1) * TieCount)))
         ' Rnd(0) repeats the number Rnd(1) just drew, so Hor and Ver come from the same tie index.
-        ' Rnd is below 1, so the index stays in 0 to MaxChildren - 1.
-        Ver = PreciseHor(CInt(Int(Rnd(0) * MaxChildren)))
+        ' Rnd is below 1, so the index stays in 0 to TieCount - 1.
+        Ver = TiedVer(CInt(Int(Rnd(0) * TieCount)))
 
         FormGame.ProgressBar.Value = 0
     End Sub
@@ -369,8 +369,8 @@ Module GameLogic
         'Future Stars and Future Status define current board
         Dim Consequent(5, 5) As Integer
         Dim Forecast(5, 5) As Integer
-        Dim DiamondVer As Integer
-        Dim DiamondHor As Integer
+        Dim LastHor As Integer
+        Dim LastVer As Integer
         Dim Increm As Single
         Dim Hor As Integer
         Dim Ver As Integer
@@ -381,18 +381,18 @@ Module GameLogic
         ' to the matching squares.
         If Check2FoldSymmetry(FutureStars, FutureStatus) Then
             If Check4FoldSymmetry(FutureStars, FutureStatus) Then
-                DiamondHor = 2
-                DiamondVer = 2
+                LastVer = 2
+                LastHor = 2
             Else
-                DiamondVer = 5
-                DiamondHor = 2
+                LastHor = 5
+                LastVer = 2
             End If
         Else
-            DiamondVer = 5
-            DiamondHor = 5
+            LastHor = 5
+            LastVer = 5
         End If
-        For Hor = 0 To DiamondVer
-            For Ver = 0 To DiamondHor
+        For Hor = 0 To LastHor
+            For Ver = 0 To LastVer
                 If FutureStatus(Hor, Ver) = 0 Or FutureStatus(Hor, Ver) = Turn Then
                     Children(Hor, Ver) = 0
                     For HorPosition = 0 To 5 ''copy current board onto new future board
@@ -429,7 +429,7 @@ Module GameLogic
                 End If
                 ' The sum is 4 for four-fold symmetry, 7 for two-fold and 10 when the whole board
                 ' is searched.
-                Select Case DiamondVer + DiamondHor
+                Select Case LastHor + LastVer
                     Case 4
                         Children(5 - Ver, Hor) = Children(Hor, Ver)
                         Children(5 - Hor, 5 - Ver) = Children(Hor, Ver)
@@ -442,7 +442,7 @@ Module GameLogic
                     ' The step is 100 over the number of squares searched. A full board gives
                     ' 100/36, about 2.78, which rounds to 3 per square, so 36 steps would pass
                     ' 100. The clamp below stops at 100.
-                    Increm = 100 / ((DiamondVer + 1) * (DiamondHor + 1))
+                    Increm = 100 / ((LastHor + 1) * (LastVer + 1))
                     If FormGame.ProgressBar.Value + Increm > 100 Then
                         FormGame.ProgressBar.Increment(100 - FormGame.ProgressBar.Value)
                     Else : FormGame.ProgressBar.Increment(Increm)
