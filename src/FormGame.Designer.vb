@@ -22,7 +22,7 @@ Partial Class FormGame
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim crs As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormGame))
         Me.DataGridViewGame = New System.Windows.Forms.DataGridView()
         Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -79,11 +79,11 @@ Partial Class FormGame
         Me.DataGridViewGame.Name = "DataGridViewGame"
         Me.DataGridViewGame.ReadOnly = True
         Me.DataGridViewGame.RowHeadersVisible = False
-        crs.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
-        crs.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
-        crs.Font = New System.Drawing.Font("Wingdings", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
-        crs.ForeColor = System.Drawing.Color.Yellow
-        Me.DataGridViewGame.RowsDefaultCellStyle = crs
+        DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer))
+        DataGridViewCellStyle1.Font = New System.Drawing.Font("Wingdings", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(2, Byte))
+        DataGridViewCellStyle1.ForeColor = System.Drawing.Color.Yellow
+        Me.DataGridViewGame.RowsDefaultCellStyle = DataGridViewCellStyle1
         Me.DataGridViewGame.RowTemplate.Height = 75
         Me.DataGridViewGame.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
         Me.DataGridViewGame.ScrollBars = System.Windows.Forms.ScrollBars.None

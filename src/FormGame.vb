@@ -2,7 +2,7 @@ Public Class FormGame
     Private CanvasBitmap As Bitmap
     Private Canvas As Graphics
 
-    Private Sub GameForm_Load(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub FormGame_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         'resize the progress bar
         ResizeProgressBar()
 
@@ -33,12 +33,12 @@ Public Class FormGame
 
     Private Sub DrawBackground()
 
-        Dim Temp As Integer
+        Dim Grey As Integer
         Dim RandX As Integer
         Dim RandY As Integer
         Dim SpecksCount As Integer
 
-        Dim Line As Integer
+        Dim Speck As Integer
 
         'Create the drawing tools
         CanvasBitmap = New Bitmap(PictureBoxBackground.Width, PictureBoxBackground.Height)
@@ -51,18 +51,18 @@ Public Class FormGame
         SpecksCount = PictureBoxBackground.Width * PictureBoxBackground.Height / 1500
 
         'Plot the points
-        For Line = 1 To SpecksCount
+        For Speck = 1 To SpecksCount
             ' Int of Rnd times Width gives 0 to Width - 1, always inside the bitmap.
             RandX = Int(Rnd() * PictureBoxBackground.Width)
             RandY = Int(Rnd() * PictureBoxBackground.Height)
-            ' Rnd is in [0, 1), so Temp is a grey level from 1 to 255, within the FromArgb range.
-            Temp = Rnd() * 254 + 1
+            ' Rnd is in [0, 1), so Grey is a grey level from 1 to 255, within the FromArgb range.
+            Grey = Rnd() * 254 + 1
 
-            DrawPoint(RandX, RandY, Color.FromArgb(Temp, Temp, Temp))
+            DrawPoint(RandX, RandY, Color.FromArgb(Grey, Grey, Grey))
 
             ' This keeps the window responsive while the specks are plotted.
             Application.DoEvents()
-        Next Line
+        Next Speck
 
         'Set background to bitmap, and dispose the bitmap it replaces. A resize during DoEvents
         'above runs this again and shows its own bitmap, which is then CanvasBitmap and stays.
