@@ -1,4 +1,4 @@
-''' <summary>One test for each job of the program, in the order of jobs.md.</summary>
+''' <summary>One test for each thing the program does: its start, the moves, the menus and resizing.</summary>
 Public Class JobTests
     Private ReadOnly NumStars(5, 5) As Integer
     Private ReadOnly Status(5, 5) As Integer
